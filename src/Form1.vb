@@ -138,60 +138,43 @@ Public Class Form1
     ''' function codes 0 to 23. Every stage counter ends at its end, also after Stop.
     ''' </summary>
     Private Sub MapNode(ByVal id As Integer)
-        Dim reply As Byte()
         SearchProgress4InputReg = 0
         SearchProgress4HoldingReg = 0
         SearchProgress4DiscreteInput = 0
         SearchProgress4Coil = 0
         SearchProgress4FC = 0
-        For offset As Integer = 0 To 9998
-            If Halted() Then Exit For
-            SearchProgress4InputReg = offset
-            reply = Request(id, 4, offset >> 8, offset And 255, 0, 1)
-            If Normal(reply, 4) Then
+        MapStage(id, 4, SearchProgress4InputReg,
+            Sub(offset, reply)
                 InputRegisters(InputRegsQTY) = offset
                 InputRegValue(InputRegsQTY) = reply(3) * 256 + reply(4)
                 InputRegsQTY = InputRegsQTY + 1
-            End If
-        Next
-        For offset As Integer = 0 To 9998
-            If Halted() Then Exit For
-            SearchProgress4HoldingReg = offset
-            reply = Request(id, 3, offset >> 8, offset And 255, 0, 1)
-            If Normal(reply, 3) Then
+            End Sub)
+        MapStage(id, 3, SearchProgress4HoldingReg,
+            Sub(offset, reply)
                 HoldingRegisters(HoldingRegsQTY) = offset
                 HoldRegValue(HoldingRegsQTY) = reply(3) * 256 + reply(4)
                 HoldingWritable(HoldingRegsQTY) = Normal(Request(id, 6, offset >> 8, offset And 255, reply(3), reply(4)), 6)
                 HoldingRegsQTY = HoldingRegsQTY + 1
-            End If
-        Next
-        For offset As Integer = 0 To 9998
-            If Halted() Then Exit For
-            SearchProgress4DiscreteInput = offset
-            reply = Request(id, 2, offset >> 8, offset And 255, 0, 1)
-            If Normal(reply, 2) Then
+            End Sub)
+        MapStage(id, 2, SearchProgress4DiscreteInput,
+            Sub(offset, reply)
                 DiscreteInputs(DiscreteInputsQTY) = offset
                 DiscreteInputRegValue(DiscreteInputsQTY) = (reply(3) And 1) = 1
                 DiscreteInputsQTY = DiscreteInputsQTY + 1
-            End If
-        Next
-        For offset As Integer = 0 To 9998
-            If Halted() Then Exit For
-            SearchProgress4Coil = offset
-            reply = Request(id, 1, offset >> 8, offset And 255, 0, 1)
-            If Normal(reply, 1) Then
+            End Sub)
+        MapStage(id, 1, SearchProgress4Coil,
+            Sub(offset, reply)
                 Coils(CoilQTY) = offset
                 CoilRegValue(CoilQTY) = (reply(3) And 1) = 1
                 CoilWritable(CoilQTY) = Normal(Request(id, 5, offset >> 8, offset And 255, If(CoilRegValue(CoilQTY), 255, 0), 0), 5)
                 CoilQTY = CoilQTY + 1
-            End If
-        Next
+            End Sub)
         For fc As Integer = 0 To 23
             If Halted() Then Exit For
             SearchProgress4FC = fc
-            reply = Request(id, fc, ProbeData(fc))
+            Dim answer As Byte() = Request(id, fc, ProbeData(fc))
             ' Exception 01 is "illegal function"; any other answer shows the code is supported.
-            If reply IsNot Nothing AndAlso Not (reply(1) = (fc Or &H80) AndAlso reply(2) = 1) Then
+            If answer IsNot Nothing AndAlso Not (answer(1) = (fc Or &H80) AndAlso answer(2) = 1) Then
                 SupportFC(FC_QTY) = fc
                 FC_QTY = FC_QTY + 1
             End If
@@ -201,6 +184,19 @@ Public Class Form1
         SearchProgress4DiscreteInput = 9998
         SearchProgress4Coil = 9998
         SearchProgress4FC = 23
+    End Sub
+
+    ''' <summary>
+    ''' Reads offsets 0 to 9998 of node id one at a time with function code fc, progress following
+    ''' the offset, and hands each one answered normally to found with its reply.
+    ''' </summary>
+    Private Sub MapStage(ByVal id As Integer, ByVal fc As Integer, ByRef progress As Integer, ByVal found As Action(Of Integer, Byte()))
+        For offset As Integer = 0 To 9998
+            If Halted() Then Exit For
+            progress = offset
+            Dim reply As Byte() = Request(id, fc, offset >> 8, offset And 255, 0, 1)
+            If Normal(reply, fc) Then found(offset, reply)
+        Next
     End Sub
 
     Private Shared Function Normal(ByVal reply As Byte(), ByVal fc As Integer) As Boolean
