@@ -27,10 +27,12 @@ Public Class ScanTests
         Return d IsNot Nothing AndAlso Form1.SearchProgress = 255 AndAlso d.cmbWhichNode.Enabled AndAlso d.cmbWhichNode.Items.Count = Form1.modbusQTY
     End Function
 
-    ''' <summary>The mapping has reached its last code and the dialog shows all it found.</summary>
+    ''' <summary>
+    ''' The mapping has found a function code, reached its last and the dialog shows all it found.
+    ''' </summary>
     Private Shared Function MapShown() As Boolean
         Dim d As SearchResult = Dialog()
-        Return Form1.SearchProgress4FC = 23 AndAlso d.cmbWhichNode.Enabled AndAlso
+        Return Form1.FC_QTY > 0 AndAlso Form1.SearchProgress4FC = 23 AndAlso d.cmbWhichNode.Enabled AndAlso
             d.lsInputRegAddr.Items.Count = Form1.InputRegsQTY AndAlso d.lsHoldingRegAdr.Items.Count = Form1.HoldingRegsQTY AndAlso
             d.lsDiscreteInputAddr.Items.Count = Form1.DiscreteInputsQTY AndAlso d.lsCoilsAddr.Items.Count = Form1.CoilQTY AndAlso
             d.lsSupportedFC.Items.Count = Form1.FC_QTY
@@ -103,7 +105,7 @@ Public Class ScanTests
                 If stage = 0 AndAlso IdsShown() Then
                     stage = 1
                     d.cmbWhichNode.SelectedIndex = 0
-                ElseIf stage = 1 AndAlso Form1.FC_QTY > 0 AndAlso MapShown() Then
+                ElseIf stage = 1 AndAlso MapShown() Then
                     shown.AddRange({Items(d.lsInputRegAddr), Items(d.lsHoldingRegAdr), Items(d.lsDiscreteInputAddr), Items(d.lsCoilsAddr)})
                     shown.Add(Form1.SupportFC.Take(Form1.FC_QTY).Select(Function(fc) fc.ToString()).ToArray())
                     shown.Add(Form1.InputRegValue.Take(3).Concat(Form1.HoldRegValue.Take(3)).Select(Function(v) v.ToString()).ToArray())
@@ -111,7 +113,7 @@ Public Class ScanTests
                     sunSpec.Add(d.lblSunSpec.Visible)
                     stage = 2
                     d.cmbWhichNode.SelectedIndex = 1
-                ElseIf stage = 2 AndAlso Form1.FC_QTY > 0 AndAlso MapShown() Then
+                ElseIf stage = 2 AndAlso MapShown() Then
                     sunSpec.Add(d.lblSunSpec.Visible)
                     d.OK_Button.PerformClick()
                     Return True
@@ -164,7 +166,7 @@ Public Class ScanTests
                 If stage = 0 AndAlso IdsShown() Then
                     stage = 1
                     d.cmbWhichNode.SelectedIndex = 1
-                ElseIf stage = 1 AndAlso Form1.FC_QTY > 0 AndAlso MapShown() Then
+                ElseIf stage = 1 AndAlso MapShown() Then
                     stage = 2
                     d.btnSaveResult.PerformClick()
                     stage = 3
