@@ -302,7 +302,7 @@ Public Class SearchResult
                 strWriter.WriteLine("Holding Registers: ")
 
                 For j = 0 To Result_Modbus_HoldingRegQTY(iiDeviceID) - 1
-                    If Result_Modbus_HoldingRegAddr(iiDeviceID, 0) < 9999 Then
+                    If Result_Modbus_HoldingRegAddr(iiDeviceID, j) < 9999 Then
                         strWriter.WriteLine("Addr: " & Convert.ToString(40001 + Result_Modbus_HoldingRegAddr(iiDeviceID, j)) & IIf(Result_Modbus_HoldingRegWritable(iiDeviceID, j), " Writable", "") & " Value: 0x" & Convert.ToString(Result_Modbus_HoldingRegValue(iiDeviceID, j), 16))
                     Else
                         strWriter.WriteLine("Addr: " & Convert.ToString(400001 + Result_Modbus_HoldingRegAddr(iiDeviceID, j)) & IIf(Result_Modbus_HoldingRegWritable(iiDeviceID, j), " Writable", "") & " Value: 0x" & Convert.ToString(Result_Modbus_HoldingRegValue(iiDeviceID, j), 16))
