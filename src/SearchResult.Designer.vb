@@ -39,7 +39,7 @@ Partial Class SearchResult
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.lblBodbusType = New System.Windows.Forms.Label()
+        Me.lblModbusType = New System.Windows.Forms.Label()
         Me.lsSupportedFC = New System.Windows.Forms.ListBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.btnSaveResult = New System.Windows.Forms.Button()
@@ -192,14 +192,14 @@ Partial Class SearchResult
         'Timer1
         '
         '
-        'lblBodbusType
+        'lblModbusType
         '
-        Me.lblBodbusType.AutoSize = True
-        Me.lblBodbusType.Location = New System.Drawing.Point(292, 18)
-        Me.lblBodbusType.Name = "lblBodbusType"
-        Me.lblBodbusType.Size = New System.Drawing.Size(37, 17)
-        Me.lblBodbusType.TabIndex = 10
-        Me.lblBodbusType.Text = "RTU"
+        Me.lblModbusType.AutoSize = True
+        Me.lblModbusType.Location = New System.Drawing.Point(292, 18)
+        Me.lblModbusType.Name = "lblModbusType"
+        Me.lblModbusType.Size = New System.Drawing.Size(37, 17)
+        Me.lblModbusType.TabIndex = 10
+        Me.lblModbusType.Text = "RTU"
         '
         'lsSupportedFC
         '
@@ -298,7 +298,7 @@ Partial Class SearchResult
         Me.Controls.Add(Me.lsCoilsAddr)
         Me.Controls.Add(Me.lsDiscreteInputAddr)
         Me.Controls.Add(Me.lsSupportedFC)
-        Me.Controls.Add(Me.lblBodbusType)
+        Me.Controls.Add(Me.lblModbusType)
         Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.OK_Button)
         Me.Controls.Add(Me.Label5)
@@ -346,7 +346,7 @@ Partial Class SearchResult
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents lblBodbusType As System.Windows.Forms.Label
+    Friend WithEvents lblModbusType As System.Windows.Forms.Label
     Friend WithEvents lsSupportedFC As System.Windows.Forms.ListBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents btnSaveResult As System.Windows.Forms.Button

@@ -120,7 +120,7 @@ Public Class SearchResult
 
         lblBaudRate.Text = Convert.ToString(Form1.ModBusBaudRate)
         ' ModBusType 0 shows RTU. Any other value shows ASCII.
-        lblBodbusType.Text = IIf(Form1.ModBusType = 0, "Modbus RTU", "Modbus ASCII")
+        lblModbusType.Text = IIf(Form1.ModBusType = 0, "Modbus RTU", "Modbus ASCII")
 
         StatusLbl1.Text = Form1.CurrentStep & " of " & Form1.TotalSteps
         ' Register, input, coil and FC results are gathered only after a node has been chosen.
@@ -284,7 +284,7 @@ Public Class SearchResult
 
             strWriter.WriteLine()
             strWriter.WriteLine("Modbus Device search Results:")
-            strWriter.WriteLine("Baud Rate is " & lblBaudRate.Text & "bps.  Modbus Type is " & lblBodbusType.Text)
+            strWriter.WriteLine("Baud Rate is " & lblBaudRate.Text & "bps.  Modbus Type is " & lblModbusType.Text)
             Dim ii As Integer
             For ii = 0 To Form1.modbusQTY - 1
                 strWriter.WriteLine()

@@ -56,7 +56,7 @@ Public Class ScanTests
                 If Not IdsShown() Then Return False
                 ids = Items(Dialog().lstModbusIDSearchresult)
                 nodes = Dialog().cmbWhichNode.Items.Cast(Of String)().ToArray()
-                labels = Dialog().lblBaudRate.Text & " " & Dialog().lblBodbusType.Text
+                labels = Dialog().lblBaudRate.Text & " " & Dialog().lblModbusType.Text
                 Dialog().OK_Button.PerformClick()
                 Return True
             End Function)
@@ -71,7 +71,7 @@ Public Class ScanTests
         Search(StandIn("ascii"), "19200", 1,
             Function()
                 If Not IdsShown() Then Return False
-                labels = Dialog().lblBaudRate.Text & " " & Dialog().lblBodbusType.Text
+                labels = Dialog().lblBaudRate.Text & " " & Dialog().lblModbusType.Text
                 Dialog().OK_Button.PerformClick()
                 Return True
             End Function)
