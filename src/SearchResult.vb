@@ -291,53 +291,50 @@ Public Class SearchResult
                 strWriter.WriteLine("The following information is for modbus ID=" & Convert.ToString(Form1.ModbusID(ii)))
                 strWriter.WriteLine("Input Registers: ")
                 Dim j As Integer
-                Dim iiDeviceID As Integer = ii
-                For j = 0 To Result_Modbus_InputRegQTY(iiDeviceID) - 1
+                For j = 0 To Result_Modbus_InputRegQTY(ii) - 1
                     ' Values are written in lowercase hex without leading zeros, for example 31
                     ' gives 0x1f and 65535 gives 0xffff.
-                    strWriter.WriteLine("Addr: " & Convert.ToString(30001 + Result_Modbus_InputRegAddr(iiDeviceID, j)) & " Value: 0x" & Convert.ToString(Result_Modbus_InputRegValue(iiDeviceID, j), 16))
+                    strWriter.WriteLine("Addr: " & Convert.ToString(30001 + Result_Modbus_InputRegAddr(ii, j)) & " Value: 0x" & Convert.ToString(Result_Modbus_InputRegValue(ii, j), 16))
                 Next
-                If Result_Modbus_InputRegQTY(iiDeviceID) = 0 Then strWriter.WriteLine("No Any Input Register")
+                If Result_Modbus_InputRegQTY(ii) = 0 Then strWriter.WriteLine("No Any Input Register")
 
                 strWriter.WriteLine("Holding Registers: ")
 
-                For j = 0 To Result_Modbus_HoldingRegQTY(iiDeviceID) - 1
-                    If Result_Modbus_HoldingRegAddr(iiDeviceID, j) < 9999 Then
-                        strWriter.WriteLine("Addr: " & Convert.ToString(40001 + Result_Modbus_HoldingRegAddr(iiDeviceID, j)) & IIf(Result_Modbus_HoldingRegWritable(iiDeviceID, j), " Writable", "") & " Value: 0x" & Convert.ToString(Result_Modbus_HoldingRegValue(iiDeviceID, j), 16))
+                For j = 0 To Result_Modbus_HoldingRegQTY(ii) - 1
+                    If Result_Modbus_HoldingRegAddr(ii, j) < 9999 Then
+                        strWriter.WriteLine("Addr: " & Convert.ToString(40001 + Result_Modbus_HoldingRegAddr(ii, j)) & IIf(Result_Modbus_HoldingRegWritable(ii, j), " Writable", "") & " Value: 0x" & Convert.ToString(Result_Modbus_HoldingRegValue(ii, j), 16))
                     Else
-                        strWriter.WriteLine("Addr: " & Convert.ToString(400001 + Result_Modbus_HoldingRegAddr(iiDeviceID, j)) & IIf(Result_Modbus_HoldingRegWritable(iiDeviceID, j), " Writable", "") & " Value: 0x" & Convert.ToString(Result_Modbus_HoldingRegValue(iiDeviceID, j), 16))
+                        strWriter.WriteLine("Addr: " & Convert.ToString(400001 + Result_Modbus_HoldingRegAddr(ii, j)) & IIf(Result_Modbus_HoldingRegWritable(ii, j), " Writable", "") & " Value: 0x" & Convert.ToString(Result_Modbus_HoldingRegValue(ii, j), 16))
                     End If
                 Next
-                If Result_Modbus_HoldingRegQTY(iiDeviceID) = 0 Then strWriter.WriteLine("No Any Holding Register")
+                If Result_Modbus_HoldingRegQTY(ii) = 0 Then strWriter.WriteLine("No Any Holding Register")
                 strWriter.WriteLine("Discrete Inputs: ")
-                For j = 0 To Result_Modbus_DiscreteInputQTY(iiDeviceID) - 1
-                    strWriter.WriteLine("Addr: " & Convert.ToString(10001 + Result_Modbus_DiscreteInputAddr(iiDeviceID, j)) & " Value: " & IIf(Result_Modbus_DiscreteInputValue(iiDeviceID, j), "True", "False"))
+                For j = 0 To Result_Modbus_DiscreteInputQTY(ii) - 1
+                    strWriter.WriteLine("Addr: " & Convert.ToString(10001 + Result_Modbus_DiscreteInputAddr(ii, j)) & " Value: " & IIf(Result_Modbus_DiscreteInputValue(ii, j), "True", "False"))
                 Next
-                If Result_Modbus_DiscreteInputQTY(iiDeviceID) = 0 Then strWriter.WriteLine("No Any Discrete Input")
+                If Result_Modbus_DiscreteInputQTY(ii) = 0 Then strWriter.WriteLine("No Any Discrete Input")
                 strWriter.WriteLine("Coils: ")
-                For j = 0 To Result_Modbus_CoilQTY(iiDeviceID) - 1
-                    strWriter.WriteLine("Addr: " & Convert.ToString(1 + Result_Modbus_CoilAddr(iiDeviceID, j)) & IIf(Result_Modbus_CoilWritable(iiDeviceID, j), " Writable", "") & " Value: " & IIf(Result_Modbus_CoilValue(iiDeviceID, j), "True", "False"))
+                For j = 0 To Result_Modbus_CoilQTY(ii) - 1
+                    strWriter.WriteLine("Addr: " & Convert.ToString(1 + Result_Modbus_CoilAddr(ii, j)) & IIf(Result_Modbus_CoilWritable(ii, j), " Writable", "") & " Value: " & IIf(Result_Modbus_CoilValue(ii, j), "True", "False"))
                 Next
-                If Result_Modbus_CoilQTY(iiDeviceID) = 0 Then strWriter.WriteLine("No Any Coil Output")
-                If Result_Support_SunSpec(iiDeviceID) = True Then
+                If Result_Modbus_CoilQTY(ii) = 0 Then strWriter.WriteLine("No Any Coil Output")
+                If Result_Support_SunSpec(ii) = True Then
                     strWriter.WriteLine()
                     strWriter.WriteLine("This Device supports SunSpec Protocol ")
                     strWriter.WriteLine("SunSpec information shown below: ")
                     ' The SunSpec section walks holding entries as a chain of blocks: a model
                     ' number, a length in words, then that many data words. The index arithmetic
                     ' treats list entries as consecutive registers.
-                    Dim BaseAddrIndex, j1, dataLenth As Integer
-                    BaseAddrIndex = Result_SunSpec_BaseAddr_index(iiDeviceID)
-                    j1 = Result_Modbus_HoldingRegAddr(iiDeviceID, BaseAddrIndex)
-                    strWriter.WriteLine("Base Address: " & 40001 + j1)
+                    Dim dataLenth As Integer
+                    strWriter.WriteLine("Base Address: " & 40001 + Result_Modbus_HoldingRegAddr(ii, Result_SunSpec_BaseAddr_index(ii)))
                     ' Starts two entries past the base to skip the two marker values.
-                    j = Result_SunSpec_BaseAddr_index(iiDeviceID) + 2
+                    j = Result_SunSpec_BaseAddr_index(ii) + 2
                     ' The test keeps j + 1, the length entry, within the stored entries.
-                    Do While j < Result_Modbus_HoldingRegQTY(iiDeviceID) - 1
-                        Select Case Result_Modbus_HoldingRegValue(iiDeviceID, j)
+                    Do While j < Result_Modbus_HoldingRegQTY(ii) - 1
+                        Select Case Result_Modbus_HoldingRegValue(ii, j)
                             Case 1 : strWriter.Write("Common Mode, ")
                             Case 2 : strWriter.Write("Basic Aggregator Mode(2), ")
-                            Case 10 To 19 : strWriter.Write("Network Configuration Mode(" & Result_Modbus_HoldingRegValue(iiDeviceID, j) & "), ")
+                            Case 10 To 19 : strWriter.Write("Network Configuration Mode(" & Result_Modbus_HoldingRegValue(ii, j) & "), ")
                             Case 101 : strWriter.Write("Inverter (Single Phase) Mode(101), ")
                             Case 102 : strWriter.Write("Inverter (Split-Phase) Mode(102), ")
                             Case 103 : strWriter.Write("Inverter (Three Phase) Mode(103), ")
@@ -412,11 +409,11 @@ Public Class SearchResult
                             Case 64112 : strWriter.Write("OutBack FM Charge Controller Mode(64112), ")
                             ' 65535 ends the chain, and the length line is not written for it.
                             Case 65535 : Exit Do
-                            Case Else : strWriter.Write("Unknown Mode" & "(" & Result_Modbus_HoldingRegValue(iiDeviceID, j) & "), ")
+                            Case Else : strWriter.Write("Unknown Mode" & "(" & Result_Modbus_HoldingRegValue(ii, j) & "), ")
                         End Select
-                        dataLenth = Result_Modbus_HoldingRegValue(iiDeviceID, j + 1)
+                        dataLenth = Result_Modbus_HoldingRegValue(ii, j + 1)
                         strWriter.Write("Mode Data Length: " & dataLenth & " words, ")
-                        strWriter.WriteLine("Data Start Address: " & Result_Modbus_HoldingRegAddr(iiDeviceID, j + 2))
+                        strWriter.WriteLine("Data Start Address: " & Result_Modbus_HoldingRegAddr(ii, j + 2))
                         ' Jumps past the model number, the length and the data. For example, j = 7
                         ' with a length of 66 moves to 75.
                         j = j + 2 + dataLenth
